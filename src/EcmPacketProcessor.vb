@@ -504,7 +504,7 @@ Public Class EcmPacketProcessor
                 ' Each port has its own Try, so a bad or failing port is logged and the remaining
                 ' ports are still sent.
                 Try
-                    BroadcastEP = New System.Net.IPEndPoint(System.Net.IPAddress.Parse("255.255.255.255"), PortsToSend(port))
+                    BroadcastEP = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(My.Settings.BroadcastAddress), PortsToSend(port))
                     BytesSent = aUdpClient.Send(SendBuffer, ByteCount, BroadcastEP)
                     If BytesSent < ByteCount Then
                         tenLog("SendBroadcast Send Failed. Tried to send " & s.Length.ToString() & " Chars.  Only sent " & BytesSent.ToString() & " Chars.", True)

@@ -17,6 +17,7 @@ Module Ui
         If Started Then Exit Sub
         Started = True
         Settings.Reset()
+        Settings.BroadcastAddress = "127.0.0.1"
         Dim UiThread As New Thread(Sub() Global.tenLannovioServer.My.MyProject.Application.Run(New String() {}))
         UiThread.SetApartmentState(ApartmentState.STA)
         UiThread.IsBackground = True

@@ -216,6 +216,18 @@ Namespace My
                 Me("CsvPath") = value
             End Set
         End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("255.255.255.255")>
+        Public Property BroadcastAddress() As String
+            Get
+                Return CType(Me("BroadcastAddress"), String)
+            End Get
+            Set
+                Me("BroadcastAddress") = value
+            End Set
+        End Property
     End Class
 End Namespace
 

@@ -132,7 +132,7 @@ Public Class DataPathTests
         Using Udp As UdpClient = Listen(18104)
             SetMeter(3, 1002, 1, 2)
             Dim Client As TcpClient = Connect(0, 18004)
-            Send(Client, Packet(1, 1002, 16777215, {cMax5 - 50, 0}))
+            Send(Client, Packet(1, 1002, 16777215, {256.0R ^ 5 - 50, 0}))
             Send(Client, Packet(1, 1002, 16777216 + 1, {50, 0}))
             Assert.Equal("1,2,50,50.00,0,0.00,0,0.00,0,0.00", Tail(Receive(Udp)))
             Assert.True(LogLines("Rolled Over for ECM/GEM 4, Channel Ch1") > 0)

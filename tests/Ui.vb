@@ -18,6 +18,7 @@ Module Ui
         Started = True
         Settings.Reset()
         Settings.BroadcastAddress = "127.0.0.1"
+        Settings.Save() ' on disk, so that the first start's Upgrade and the tests' Reload keep it
         Dim UiThread As New Thread(Sub() Global.tenLannovioServer.My.MyProject.Application.Run(New String() {}))
         UiThread.SetApartmentState(ApartmentState.STA)
         UiThread.IsBackground = True

@@ -750,6 +750,7 @@ Partial Class frmOptions
         '
         Me.radFew.AutoSize = True
         Me.radFew.Location = New System.Drawing.Point(0, 3)
+        Me.radFew.Size = New System.Drawing.Size(43, 17)
         Me.radFew.Text = "Few"
         Me.radFew.Name = "radFew"
         Me.radFew.TabIndex = 83
@@ -758,6 +759,7 @@ Partial Class frmOptions
         '
         Me.radMore.AutoSize = True
         Me.radMore.Location = New System.Drawing.Point(60, 3)
+        Me.radMore.Size = New System.Drawing.Size(49, 17)
         Me.radMore.Text = "More"
         Me.radMore.Name = "radMore"
         Me.radMore.TabIndex = 84
@@ -766,6 +768,7 @@ Partial Class frmOptions
         '
         Me.radAll.AutoSize = True
         Me.radAll.Location = New System.Drawing.Point(120, 3)
+        Me.radAll.Size = New System.Drawing.Size(36, 17)
         Me.radAll.Text = "All"
         Me.radAll.Name = "radAll"
         Me.radAll.TabIndex = 85

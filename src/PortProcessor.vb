@@ -299,9 +299,11 @@ Public Class PortProcessor
             EthernetThread.Start()
             tenLog("Now Listening on TCP Port " + Ports(PortNumber).PortNumber.ToString + " for Port " + (PortNumber + 1).ToString, True)
             Ports(PortNumber).IsOpen = True
-            ' Returns only after the listener thread has accepted a client. DoEvents keeps the
-            ' message loop running meanwhile.
+            ' Returns only after the listener thread has accepted a client, or fails if the thread
+            ' ends first, e.g. when the TCP port is in use. DoEvents keeps the message loop running
+            ' meanwhile.
             Do Until EthernetConnected
+                If Not EthernetThread.IsAlive Then Throw New Exception("Listener stopped before a client connected")
                 System.Windows.Forms.Application.DoEvents()
             Loop
         Catch ex As Exception
@@ -317,12 +319,12 @@ Public Class PortProcessor
     Public Sub CloseEthernet()
 
         Try
-            ' The thread is signalled first. Stopping the listener afterwards also ends an
+            ' The thread is signalled first. Stopping the listener before the Join also ends an
             ' AcceptTcpClient that is still waiting. Errors here are ignored so the port is always
             ' marked closed.
             EthernetShuttingDown = True
-            EthernetThread.Join(20000)
             aTcpListener.Stop()
+            EthernetThread.Join(20000)
             aTcpListener = Nothing
             aTcpClient.Close()
             aTcpClient = Nothing

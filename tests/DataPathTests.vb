@@ -197,15 +197,26 @@ Public Class DataPathTests
     End Sub
 
     <Fact>
-    Public Sub ComPortThatCannotOpenIsLoggedAndLeftClosed()
+    Public Sub PortThatCannotOpenIsLoggedAndLeftClosed()
         Ui.Start()
         Ports(2).Enabled = True
         Ports(2).IsSerialPort = True
         Ports(2).PortNumber = 99
+        Ports(3).Enabled = True
+        Ports(3).IsSerialPort = False
+        Ports(3).PortNumber = 18009
+        Dim InUse As New TcpListener(IPAddress.Any, 18009)
+        InUse.Start()
         Dim Click As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Run(Sub() Click.Invoke(M.grdPorts, {New DataGridViewCellEventArgs(5, 2)}))
         Assert.Equal(1, LogLines("Port 3 Open Failure"))
-        Assert.False(Ports(2).IsOpen)
-        Assert.Equal("Closed", Read(Function() M.grdPorts.Rows(2).Cells(1).Value))
+        Dim Clicking As IAsyncResult = M.BeginInvoke(Sub() Click.Invoke(M.grdPorts, {New DataGridViewCellEventArgs(5, 3)}))
+        Assert.True(Clicking.AsyncWaitHandle.WaitOne(10000))
+        InUse.Stop()
+        Assert.Equal(1, LogLines("Failure Starting Ethernet Thread for Port 4"))
+        For Each Index As Integer In {2, 3}
+            Assert.False(Ports(Index).IsOpen)
+            Assert.Equal("Closed", Read(Function() M.grdPorts.Rows(Index).Cells(1).Value))
+        Next
     End Sub
 End Class

@@ -56,39 +56,39 @@ Public Class EcmPacketProcessor
     Public Sub ProcessPacket(ByVal theRecord() As Byte, ByVal NumOfBytes As Integer, ByVal EcmMode As Integer,
                              ByVal pPortNumber As Integer)
         Dim s As String
-        Dim vAux1Wh As Double
+        Dim vAux1WattSecs As Double
         Dim vAux1Watts As Double
-        Dim vAux2Wh As Double
+        Dim vAux2WattSecs As Double
         Dim vAux2Watts As Double
-        Dim vAux3Wh As Double
+        Dim vAux3WattSecs As Double
         Dim vAux3Watts As Double
-        Dim vAux4Wh As Double
+        Dim vAux4WattSecs As Double
         Dim vAux4Watts As Double
-        Dim vAux5Wh As Double
+        Dim vAux5WattSecs As Double
         Dim vAux5Watts As Double
-        Dim vChan1Wh As Double
-        Dim vChan1WhP As Double
+        Dim vChan1WattSecs As Double
+        Dim vChan1WattSecsP As Double
         Dim vChan1Watts As Double
         Dim vChan1WattsP As Double
-        Dim vChan2Wh As Double
-        Dim vChan2WhP As Double
+        Dim vChan2WattSecs As Double
+        Dim vChan2WattSecsP As Double
         Dim vChan2Watts As Double
         Dim vChan2WattsP As Double
         Dim vCurrentSeconds As Double
-        Dim vCh1Wh() As Double
-        Dim vCh1WhP() As Double
+        Dim vGemWatts() As Double
+        Dim vGemWattsP() As Double
 
-        Dim vAux1WattHrs(59) As Double
-        Dim vAuxPWh(59) As Double
+        Dim vGemWattSecs(59) As Double
+        Dim vGemWattSecsP(59) As Double
 
-        vCh1Wh = New Double(59) {}
-        vCh1WhP = New Double(59) {}
+        vGemWatts = New Double(59) {}
+        vGemWattsP = New Double(59) {}
 
         Dim vCurrent As Double
         Dim vCurrent2 As Double
 
         Dim vVoltage As Double
-        Dim vCurrSeconds As Double
+        Dim vIntervalSeconds As Double
         Dim vField As String = "0.00"
 
         DisplayReceivedLine(theRecord, NumOfBytes, pPortNumber, EcmNumber)
@@ -122,27 +122,27 @@ Public Class EcmPacketProcessor
                     ' Counters are five-byte little-endian, with byte 5 as the low byte.
                     ' Multiplying by 256.0R keeps the math in Double, because 256^4 is beyond
                     ' Integer range. For example, bytes 5-9 = 16,1,0,0,0 gives 16 + 256 = 272.
-                    vChan1Wh = CDbl(theRecord(9)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(8)) * 256.0R * 256 * 256 + CDbl(theRecord(7)) * 256.0R * 256 + CDbl(theRecord(6)) * 256.0R + CDbl(theRecord(5))
-                    vChan2Wh = CDbl(theRecord(14)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(13)) * 256.0R * 256 * 256 + CDbl(theRecord(12)) * 256.0R * 256 + CDbl(theRecord(11)) * 256.0R + CDbl(theRecord(10))
-                    vChan1WhP = CDbl(theRecord(19)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(18)) * 256.0R * 256 * 256 + CDbl(theRecord(17)) * 256.0R * 256 + CDbl(theRecord(16)) * 256.0R + CDbl(theRecord(15))
-                    vChan2WhP = CDbl(theRecord(24)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(23)) * 256.0R * 256 * 256 + CDbl(theRecord(22)) * 256.0R * 256 + CDbl(theRecord(21)) * 256.0R + CDbl(theRecord(20))
+                    vChan1WattSecs = CDbl(theRecord(9)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(8)) * 256.0R * 256 * 256 + CDbl(theRecord(7)) * 256.0R * 256 + CDbl(theRecord(6)) * 256.0R + CDbl(theRecord(5))
+                    vChan2WattSecs = CDbl(theRecord(14)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(13)) * 256.0R * 256 * 256 + CDbl(theRecord(12)) * 256.0R * 256 + CDbl(theRecord(11)) * 256.0R + CDbl(theRecord(10))
+                    vChan1WattSecsP = CDbl(theRecord(19)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(18)) * 256.0R * 256 * 256 + CDbl(theRecord(17)) * 256.0R * 256 + CDbl(theRecord(16)) * 256.0R + CDbl(theRecord(15))
+                    vChan2WattSecsP = CDbl(theRecord(24)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(23)) * 256.0R * 256 * 256 + CDbl(theRecord(22)) * 256.0R * 256 + CDbl(theRecord(21)) * 256.0R + CDbl(theRecord(20))
                     ' Mode 1 carries no aux or voltage data. Zeroing them keeps their deltas at 0
                     ' and their baselines at 0.
                     If EcmMode = 3 Then
-                        vAux1Wh = CDbl(theRecord(43)) * 256.0R * 256 * 256 + CDbl(theRecord(42)) * 256.0R * 256 + CDbl(theRecord(41)) * 256.0R + CDbl(theRecord(40))
-                        vAux2Wh = CDbl(theRecord(47)) * 256.0R * 256 * 256 + CDbl(theRecord(46)) * 256.0R * 256 + CDbl(theRecord(45)) * 256.0R + CDbl(theRecord(44))
-                        vAux3Wh = CDbl(theRecord(51)) * 256.0R * 256 * 256 + CDbl(theRecord(50)) * 256.0R * 256 + CDbl(theRecord(49)) * 256.0R + CDbl(theRecord(48))
-                        vAux4Wh = CDbl(theRecord(55)) * 256.0R * 256 * 256 + CDbl(theRecord(54)) * 256.0R * 256 + CDbl(theRecord(53)) * 256.0R + CDbl(theRecord(52))
-                        vAux5Wh = CDbl(theRecord(59)) * 256.0R * 256 * 256 + CDbl(theRecord(58)) * 256.0R * 256 + CDbl(theRecord(57)) * 256.0R + CDbl(theRecord(56))
+                        vAux1WattSecs = CDbl(theRecord(43)) * 256.0R * 256 * 256 + CDbl(theRecord(42)) * 256.0R * 256 + CDbl(theRecord(41)) * 256.0R + CDbl(theRecord(40))
+                        vAux2WattSecs = CDbl(theRecord(47)) * 256.0R * 256 * 256 + CDbl(theRecord(46)) * 256.0R * 256 + CDbl(theRecord(45)) * 256.0R + CDbl(theRecord(44))
+                        vAux3WattSecs = CDbl(theRecord(51)) * 256.0R * 256 * 256 + CDbl(theRecord(50)) * 256.0R * 256 + CDbl(theRecord(49)) * 256.0R + CDbl(theRecord(48))
+                        vAux4WattSecs = CDbl(theRecord(55)) * 256.0R * 256 * 256 + CDbl(theRecord(54)) * 256.0R * 256 + CDbl(theRecord(53)) * 256.0R + CDbl(theRecord(52))
+                        vAux5WattSecs = CDbl(theRecord(59)) * 256.0R * 256 * 256 + CDbl(theRecord(58)) * 256.0R * 256 + CDbl(theRecord(57)) * 256.0R + CDbl(theRecord(56))
                         ' Voltage is sent in hundredths. For example, 12000 becomes 120.00.
                         vVoltage = CInt(theRecord(61)) * 256 + CInt(theRecord(60))
                         vVoltage = vVoltage * 0.01
                     Else
-                        vAux1Wh = 0
-                        vAux2Wh = 0
-                        vAux3Wh = 0
-                        vAux4Wh = 0
-                        vAux5Wh = 0
+                        vAux1WattSecs = 0
+                        vAux2WattSecs = 0
+                        vAux3WattSecs = 0
+                        vAux4WattSecs = 0
+                        vAux5WattSecs = 0
                         vVoltage = 0
                     End If
                     ' The first packet after Reset only records the baseline, because it has no
@@ -154,26 +154,26 @@ Public Class EcmPacketProcessor
                         ' then the ECM package may try to send a packet with a sample count of zero.  The assumption below is
                         ' if we get two packets with the same second count that is skewed, log this and just ignore the reading
                         ' by setting the seconds to 1.  Otherwise, a divide by zero error will occur and cause the C4POs to crash.
-                        vCurrSeconds = h1(vCurrentSeconds, PrevEcmSeconds, 3, "Seconds")
+                        vIntervalSeconds = CounterGrowth(vCurrentSeconds, PrevEcmSeconds, 3, "Seconds")
                         ' Equal seconds counters give an interval of 0. Any interval under 1 is
                         ' forced to 1 so the divisions below stay finite.
-                        If vCurrSeconds < 1 Then
-                            tenLog("Invalid Seconds calculated= " & vCurrSeconds.ToString(), True)
+                        If vIntervalSeconds < 1 Then
+                            tenLog("Invalid Seconds calculated= " & vIntervalSeconds.ToString(), True)
                             tenLog("  Seconds=" & vCurrentSeconds.ToString() & "  PrevEcmSeconds=" & PrevEcmSeconds.ToString() & "  Ecm=" & (EcmNumber + 1.ToString), True)
-                            vCurrSeconds = 1
+                            vIntervalSeconds = 1
                         End If
 
 
                         ' Power is the counter growth divided by the interval in seconds.
-                        vChan1Watts = h1(vChan1Wh, PrevCh1AccumWattSecs, 5, "Ch1") / vCurrSeconds
-                        vChan2Watts = h1(vChan2Wh, PrevCh2AccumWattSecs, 5, "Ch2") / vCurrSeconds
-                        vChan1WattsP = h1(vChan1WhP, PrevCh1AccumWattSecsPolar, 5, "Ch1Polar") / vCurrSeconds
-                        vChan2WattsP = h1(vChan2WhP, PrevCh2AccumWattSecsPolar, 5, "Ch2Polar") / vCurrSeconds
-                        vAux1Watts = h1(vAux1Wh, PrevAux1AccumWattSecs, 4, "Aux1") / vCurrSeconds
-                        vAux2Watts = h1(vAux2Wh, PrevAux2AccumWattSecs, 4, "Aux2") / vCurrSeconds
-                        vAux3Watts = h1(vAux3Wh, PrevAux3AccumWattSecs, 4, "Aux3") / vCurrSeconds
-                        vAux4Watts = h1(vAux4Wh, PrevAux4AccumWattSecs, 4, "Aux4") / vCurrSeconds
-                        vAux5Watts = h1(vAux5Wh, PrevAux5AccumWattSecs, 4, "Aux5") / vCurrSeconds
+                        vChan1Watts = CounterGrowth(vChan1WattSecs, PrevCh1AccumWattSecs, 5, "Ch1") / vIntervalSeconds
+                        vChan2Watts = CounterGrowth(vChan2WattSecs, PrevCh2AccumWattSecs, 5, "Ch2") / vIntervalSeconds
+                        vChan1WattsP = CounterGrowth(vChan1WattSecsP, PrevCh1AccumWattSecsPolar, 5, "Ch1Polar") / vIntervalSeconds
+                        vChan2WattsP = CounterGrowth(vChan2WattSecsP, PrevCh2AccumWattSecsPolar, 5, "Ch2Polar") / vIntervalSeconds
+                        vAux1Watts = CounterGrowth(vAux1WattSecs, PrevAux1AccumWattSecs, 4, "Aux1") / vIntervalSeconds
+                        vAux2Watts = CounterGrowth(vAux2WattSecs, PrevAux2AccumWattSecs, 4, "Aux2") / vIntervalSeconds
+                        vAux3Watts = CounterGrowth(vAux3WattSecs, PrevAux3AccumWattSecs, 4, "Aux3") / vIntervalSeconds
+                        vAux4Watts = CounterGrowth(vAux4WattSecs, PrevAux4AccumWattSecs, 4, "Aux4") / vIntervalSeconds
+                        vAux5Watts = CounterGrowth(vAux5WattSecs, PrevAux5AccumWattSecs, 4, "Aux5") / vIntervalSeconds
 
                         ' The sequence wraps to 1 once it passes 999990. The number sent is the
                         ' value before this packet's increment.
@@ -190,22 +190,22 @@ Public Class EcmPacketProcessor
                         s &= Format(Ecms(EcmNumber).FirstChannel, "0") & ","
                         s &= Format(Ecms(EcmNumber).LastChannel, "0") & ","
                         s &= Format(vCurrentSeconds, "0") & ","
-                        s &= Format(vCurrSeconds, "0") & ","
+                        s &= Format(vIntervalSeconds, "0") & ","
 
-                        s &= Format(vChan1Wh, "0") & ","
+                        s &= Format(vChan1WattSecs, "0") & ","
                         s &= Format(vChan1Watts, vField) & ","
-                        s &= Format(vChan1WhP, "0") & ","
+                        s &= Format(vChan1WattSecsP, "0") & ","
                         s &= Format(vChan1WattsP, vField) & ","
 
                         If vNumOfChannels > 1 Then
-                            s &= Format(vChan2Wh, "0") & ","
+                            s &= Format(vChan2WattSecs, "0") & ","
                             s &= Format(vChan2Watts, vField) & ","
-                            s &= Format(vChan2WhP, "0") & ","
+                            s &= Format(vChan2WattSecsP, "0") & ","
                             s &= Format(vChan2WattsP, vField) & ","
                         End If
 
                         If vNumOfChannels > 2 Then
-                            s &= Format(vAux1Wh, "0") & ","
+                            s &= Format(vAux1WattSecs, "0") & ","
                             s &= Format(vAux1Watts, vField) & ","
                             ' Aux channels have no polar data, so "0,0" fills the polar fields and
                             ' keeps four fields per channel.
@@ -213,25 +213,25 @@ Public Class EcmPacketProcessor
                         End If
 
                         If vNumOfChannels > 3 Then
-                            s &= Format(vAux2Wh, "0") & ","
+                            s &= Format(vAux2WattSecs, "0") & ","
                             s &= Format(vAux2Watts, vField) & ","
                             s &= "0,0,"
                         End If
 
                         If vNumOfChannels > 4 Then
-                            s &= Format(vAux3Wh, "0") & ","
+                            s &= Format(vAux3WattSecs, "0") & ","
                             s &= Format(vAux3Watts, vField) & ","
                             s &= "0,0,"
                         End If
 
                         If vNumOfChannels > 5 Then
-                            s &= Format(vAux4Wh, "0") & ","
+                            s &= Format(vAux4WattSecs, "0") & ","
                             s &= Format(vAux4Watts, vField) & ","
                             s &= "0,0,"
                         End If
 
                         If vNumOfChannels > 6 Then
-                            s &= Format(vAux5Wh, "0") & ","
+                            s &= Format(vAux5WattSecs, "0") & ","
                             s &= Format(vAux5Watts, vField) & ","
                             s &= "0,0"
                         End If
@@ -264,7 +264,7 @@ Public Class EcmPacketProcessor
                         M.txtWrittenUdp.Text = Format(BroadcastSequenceNumber, "#,0.")
                         M.txtWrittenCsv.Text = Format(CsvSequenceNumber, "#,0.")
 
-                        M.grdEcmData.Rows(EcmNumber).Cells(2).Value = Format(vCurrSeconds, "#,0.")
+                        M.grdEcmData.Rows(EcmNumber).Cells(2).Value = Format(vIntervalSeconds, "#,0.")
 
                         Ecms(EcmNumber).Packets = Ecms(EcmNumber).Packets + 1
                         M.grdEcmData.Rows(EcmNumber).Cells(3).Value = Format(Ecms(EcmNumber).Packets, "#,0")
@@ -291,15 +291,15 @@ Public Class EcmPacketProcessor
                     ' Baselines are replaced only after the message is built, so the deltas above
                     ' use the previous packet's values.
                     PrevEcmSeconds = vCurrentSeconds
-                    PrevCh1AccumWattSecs = vChan1Wh
-                    PrevCh2AccumWattSecs = vChan2Wh
-                    PrevCh1AccumWattSecsPolar = vChan1WhP
-                    PrevCh2AccumWattSecsPolar = vChan2WhP
-                    PrevAux1AccumWattSecs = vAux1Wh
-                    PrevAux2AccumWattSecs = vAux2Wh
-                    PrevAux3AccumWattSecs = vAux3Wh
-                    PrevAux4AccumWattSecs = vAux4Wh
-                    PrevAux5AccumWattSecs = vAux5Wh
+                    PrevCh1AccumWattSecs = vChan1WattSecs
+                    PrevCh2AccumWattSecs = vChan2WattSecs
+                    PrevCh1AccumWattSecsPolar = vChan1WattSecsP
+                    PrevCh2AccumWattSecsPolar = vChan2WattSecsP
+                    PrevAux1AccumWattSecs = vAux1WattSecs
+                    PrevAux2AccumWattSecs = vAux2WattSecs
+                    PrevAux3AccumWattSecs = vAux3WattSecs
+                    PrevAux4AccumWattSecs = vAux4WattSecs
+                    PrevAux5AccumWattSecs = vAux5WattSecs
                     ' The port count includes the baseline packet. The ECM packet count in the
                     ' grid does not.
                     Ports(pPortNumber).Packets += 1
@@ -319,20 +319,20 @@ Public Class EcmPacketProcessor
                                 ' GEM layout: 48 five-byte little-endian counters start at byte 5,
                                 ' and their polar counterparts start at byte 245. For example, i =
                                 ' 47 reads bytes 240-244 and 480-484.
-                                vAux1WattHrs(i) = (CDbl(theRecord(9 + i * 5)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(8 + i * 5)) * 256.0R * 256 * 256 + CDbl(theRecord(7 + i * 5)) * 256.0R * 256 _
+                                vGemWattSecs(i) = (CDbl(theRecord(9 + i * 5)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(8 + i * 5)) * 256.0R * 256 * 256 + CDbl(theRecord(7 + i * 5)) * 256.0R * 256 _
                                                 + CDbl(theRecord(6 + i * 5)) * 256.0R + CDbl(theRecord(5 + i * 5)))
-                                vAuxPWh(i) = (CDbl(theRecord(249 + i * 5)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(248 + i * 5)) * 256.0R * 256 * 256 + CDbl(theRecord(247 + i * 5)) * 256.0R * 256 _
+                                vGemWattSecsP(i) = (CDbl(theRecord(249 + i * 5)) * 256.0R * 256 * 256 * 256 + CDbl(theRecord(248 + i * 5)) * 256.0R * 256 * 256 + CDbl(theRecord(247 + i * 5)) * 256.0R * 256 _
                                                   + CDbl(theRecord(246 + i * 5)) * 256.0R + CDbl(theRecord(245 + i * 5)))
                             Case 48 To 51
                                 ' Indexes 48-51 are three-byte counters at bytes 588-599, so i =
                                 ' 51 reads 597-599. They have no polar value.
-                                vAux1WattHrs(i) = (CDbl(theRecord(590 + (i - 48) * 3)) * 256.0R * 256 + CDbl(theRecord(589 + (i - 48) * 3)) * 256 + CDbl(theRecord(588 + (i - 48) * 3)))
-                                vAuxPWh(i) = 0
+                                vGemWattSecs(i) = (CDbl(theRecord(590 + (i - 48) * 3)) * 256.0R * 256 + CDbl(theRecord(589 + (i - 48) * 3)) * 256 + CDbl(theRecord(588 + (i - 48) * 3)))
+                                vGemWattSecsP(i) = 0
                             Case 52 To 59
                                 ' Indexes 52-59 are two-byte values at bytes 600-615, so the
                                 ' record must hold at least 616 bytes.
-                                vAux1WattHrs(i) = CDbl(theRecord(601 + (i - 52) * 2)) * 256 + CDbl(theRecord(600 + (i - 52) * 2))
-                                vAuxPWh(i) = 0
+                                vGemWattSecs(i) = CDbl(theRecord(601 + (i - 52) * 2)) * 256 + CDbl(theRecord(600 + (i - 52) * 2))
+                                vGemWattSecsP(i) = 0
                         End Select
                     Next
                     If PrevEcmSeconds > 0 Then
@@ -341,28 +341,28 @@ Public Class EcmPacketProcessor
                         ' then the ECM package may try to send a packet with a sample count of zero.  The assumption below is
                         ' if we get two packets with the same second count that is skewed, log this and just ignore the reading
                         ' by setting the seconds to 1.  Otherwise, a divide by zero error will occur and cause the C4POs to crash.
-                        vCurrSeconds = h1(vCurrentSeconds, PrevEcmSeconds, 3, "Seconds")
-                        If vCurrSeconds < 1 Then
-                            tenLog("Invalid Seconds calculated= " & vCurrSeconds.ToString(), True)
+                        vIntervalSeconds = CounterGrowth(vCurrentSeconds, PrevEcmSeconds, 3, "Seconds")
+                        If vIntervalSeconds < 1 Then
+                            tenLog("Invalid Seconds calculated= " & vIntervalSeconds.ToString(), True)
                             tenLog("  Seconds=" & vCurrentSeconds.ToString() & "  PrevEcmSeconds=" & PrevEcmSeconds.ToString() & "  Ecm=" & (EcmNumber + 1.ToString), True)
-                            vCurrSeconds = 1
+                            vIntervalSeconds = 1
                         End If
 
                         For i As Integer = 0 To 59
                             Select Case i
                                 Case 0 To 47
-                                    vCh1Wh(i) = h1(vAux1WattHrs(i), PrevGemChannels(i), 5, "Channel " & (i + 1).ToString) / vCurrSeconds
-                                    vCh1WhP(i) = h1(vAuxPWh(i), PrevGemPolarChannels(i), 5, "Polar Channel " & (i + 1).ToString) / vCurrSeconds
+                                    vGemWatts(i) = CounterGrowth(vGemWattSecs(i), PrevGemChannels(i), 5, "Channel " & (i + 1).ToString) / vIntervalSeconds
+                                    vGemWattsP(i) = CounterGrowth(vGemWattSecsP(i), PrevGemPolarChannels(i), 5, "Polar Channel " & (i + 1).ToString) / vIntervalSeconds
                                 Case 48 To 51
-                                    vCh1Wh(i) = h1(vAux1WattHrs(i), PrevGemChannels(i), 3, "Channel/Pulse " & (i + 1).ToString) / vCurrSeconds
-                                    vCh1WhP(i) = 0
+                                    vGemWatts(i) = CounterGrowth(vGemWattSecs(i), PrevGemChannels(i), 3, "Channel/Pulse " & (i + 1).ToString) / vIntervalSeconds
+                                    vGemWattsP(i) = 0
                                 Case 52 To 59
                                     ' These values are reported as read, not as a per-second
                                     ' delta. The rate field carries the raw value and the counter
                                     ' field is zeroed.
-                                    vCh1Wh(i) = vAux1WattHrs(i)
-                                    vAux1WattHrs(i) = 0
-                                    vCh1WhP(i) = 0
+                                    vGemWatts(i) = vGemWattSecs(i)
+                                    vGemWattSecs(i) = 0
+                                    vGemWattsP(i) = 0
                             End Select
                         Next
 
@@ -376,14 +376,14 @@ Public Class EcmPacketProcessor
                         s &= Format(Ecms(EcmNumber).FirstChannel, "0") & ","
                         s &= Format(Ecms(EcmNumber).LastChannel, "0") & ","
                         s &= Format(vCurrentSeconds, "0") & ","
-                        s &= Format(vCurrSeconds, "0") & ","
+                        s &= Format(vIntervalSeconds, "0") & ","
                         ' Output always starts at GEM index 0. FirstChannel and LastChannel only
                         ' set the count and the header fields.
                         For i As Integer = 0 To vNumOfChannels - 1
-                            s &= Format(vAux1WattHrs(i), "0") & ","
-                            s &= Format(vCh1Wh(i), vField) & ","
-                            s &= Format(vAuxPWh(i), "0") & ","
-                            s &= Format(vCh1WhP(i), vField) & ","
+                            s &= Format(vGemWattSecs(i), "0") & ","
+                            s &= Format(vGemWatts(i), vField) & ","
+                            s &= Format(vGemWattSecsP(i), "0") & ","
+                            s &= Format(vGemWattsP(i), vField) & ","
                         Next
 
                         If s.Substring(s.Length - 1, 1) = "," Then
@@ -404,7 +404,7 @@ Public Class EcmPacketProcessor
                         M.txtWrittenUdp.Text = Format(BroadcastSequenceNumber, "#,0.")
                         M.txtWrittenCsv.Text = Format(CsvSequenceNumber, "#,0.")
 
-                        M.grdEcmData.Rows(EcmNumber).Cells(2).Value = Format(vCurrSeconds, "#,0.")
+                        M.grdEcmData.Rows(EcmNumber).Cells(2).Value = Format(vIntervalSeconds, "#,0.")
 
                         Ecms(EcmNumber).Packets = Ecms(EcmNumber).Packets + 1
                         M.grdEcmData.Rows(EcmNumber).Cells(3).Value = Format(Ecms(EcmNumber).Packets, "#,0")
@@ -428,8 +428,8 @@ Public Class EcmPacketProcessor
                     ' Only the channels that were reported get a new baseline. Higher indexes keep
                     ' whatever was stored earlier.
                     For i As Integer = 0 To vNumOfChannels - 1
-                        PrevGemChannels(i) = vAux1WattHrs(i)
-                        PrevGemPolarChannels(i) = vAuxPWh(i)
+                        PrevGemChannels(i) = vGemWattSecs(i)
+                        PrevGemPolarChannels(i) = vGemWattSecsP(i)
                     Next
                     Ports(pPortNumber).Packets += 1
                 End If
@@ -444,7 +444,7 @@ Public Class EcmPacketProcessor
     ''' Pads the number to 15 digits and keeps the rightmost NumOfDigits. For example, 1234 with 3
     ''' gives "234".
     ''' </summary>
-    Private Function h2(ByVal aNumber As Double, ByVal NumOfDigits As Integer) As String
+    Private Function RightDigits(ByVal aNumber As Double, ByVal NumOfDigits As Integer) As String
         Dim s As String
         s = Format(aNumber, "000000000000000")
         Return Right(s, NumOfDigits)
@@ -456,7 +456,7 @@ Public Class EcmPacketProcessor
     ''' result is then lMax - prev + current: with prev 10 below lMax and current 5, the result is
     ''' 15. Any other width logs an error and returns 0, so that channel's reading comes out as 0.
     ''' </summary>
-    Private Function h1(ByVal CurrentAccumWattSecs As Double, ByVal PrevAccumWattSecs As Double, ByVal Bytes As Integer, _
+    Private Function CounterGrowth(ByVal CurrentAccumWattSecs As Double, ByVal PrevAccumWattSecs As Double, ByVal Bytes As Integer, _
     ByVal VarName As String) As Double
         Dim lMax As Double
         If CurrentAccumWattSecs < PrevAccumWattSecs Then

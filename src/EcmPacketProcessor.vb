@@ -110,12 +110,10 @@ Public Class EcmPacketProcessor
                     Me.ResetEcmCounter = theRecord(31) And 7
                     Dim AmpHours As Long = CInt(theRecord(30)) * 256 + CInt(theRecord(29))
                     Dim AmpHoursCh2 As Long = theRecord(32)
-                    Dim vtemp As Double = CInt(theRecord(34)) * 256 + CInt(theRecord(33))
                     ' Current is sent in hundredths. For example, bytes 33-34 = 232,3 gives 1000,
                     ' which becomes 10.00.
-                    vCurrent = vtemp * 0.01
-                    Dim vTemp2 As Double = CInt(theRecord(36)) * 256 + CInt(theRecord(35))
-                    vCurrent2 = vTemp2 * 0.01
+                    vCurrent = (CInt(theRecord(34)) * 256 + CInt(theRecord(33))) * 0.01
+                    vCurrent2 = (CInt(theRecord(36)) * 256 + CInt(theRecord(35))) * 0.01
                     ' A three-byte little-endian seconds counter. Its largest value, 16,777,215,
                     ' still fits in Integer.
                     vCurrentSeconds = CInt(theRecord(39)) * 256 * 256 + CInt(theRecord(38)) * 256 + CInt(theRecord(37))
@@ -159,7 +157,7 @@ Public Class EcmPacketProcessor
                         ' forced to 1 so the divisions below stay finite.
                         If vIntervalSeconds < 1 Then
                             tenLog("Invalid Seconds calculated= " & vIntervalSeconds.ToString(), True)
-                            tenLog("  Seconds=" & vCurrentSeconds.ToString() & "  PrevEcmSeconds=" & PrevEcmSeconds.ToString() & "  Ecm=" & (EcmNumber + 1.ToString), True)
+                            tenLog("  Seconds=" & vCurrentSeconds.ToString() & "  PrevEcmSeconds=" & PrevEcmSeconds.ToString() & "  Ecm=" & (EcmNumber + 1).ToString(), True)
                             vIntervalSeconds = 1
                         End If
 
@@ -178,7 +176,7 @@ Public Class EcmPacketProcessor
                         ' The sequence wraps to 1 once it passes 999990. The number sent is the
                         ' value before this packet's increment.
                         If BroadcastSequenceNumber > 999990 Then
-                            BroadcastSequenceNumber = CLng(1)
+                            BroadcastSequenceNumber = 1
                         End If
 
                         ' Message layout: "37", sequence, local timestamp, first channel, last
@@ -344,7 +342,7 @@ Public Class EcmPacketProcessor
                         vIntervalSeconds = CounterGrowth(vCurrentSeconds, PrevEcmSeconds, 3, "Seconds")
                         If vIntervalSeconds < 1 Then
                             tenLog("Invalid Seconds calculated= " & vIntervalSeconds.ToString(), True)
-                            tenLog("  Seconds=" & vCurrentSeconds.ToString() & "  PrevEcmSeconds=" & PrevEcmSeconds.ToString() & "  Ecm=" & (EcmNumber + 1.ToString), True)
+                            tenLog("  Seconds=" & vCurrentSeconds.ToString() & "  PrevEcmSeconds=" & PrevEcmSeconds.ToString() & "  Ecm=" & (EcmNumber + 1).ToString(), True)
                             vIntervalSeconds = 1
                         End If
 
@@ -367,7 +365,7 @@ Public Class EcmPacketProcessor
                         Next
 
                         If BroadcastSequenceNumber > 999990 Then
-                            BroadcastSequenceNumber = CLng(1)
+                            BroadcastSequenceNumber = 1
                         End If
 
                         s = "37,"
@@ -460,12 +458,12 @@ Public Class EcmPacketProcessor
     ByVal VarName As String) As Double
         Dim lMax As Double
         If CurrentAccumWattSecs < PrevAccumWattSecs Then
-            Select Case Bytes - 3
-                Case 0 'Three Bytes Data
+            Select Case Bytes
+                Case 3
                     lMax = cMax3
-                Case 1 'Four Bytes Data
+                Case 4
                     lMax = cMax4
-                Case 2 'Five Bytes Data
+                Case 5
                     lMax = cMax5
                 Case Else
                     tenLog("Function h1:  Invalid Bytes parameter=" & Bytes.ToString(), True)
@@ -493,12 +491,11 @@ Public Class EcmPacketProcessor
             PortsToSend = My.Settings.RemoteUdpPort.Split(","c)
 
             ' ASCII gives one byte per character, so ByteCount equals s.Length for ASCII text.
-            Dim seb As Encoding = Encoding.ASCII 'not Encoding.Unicode
 
             ' The buffer is two bytes longer than the text. Only ByteCount bytes are sent, so the
             ' extra bytes never go out.
             SendBuffer = New Byte(s.Length + 1) {}
-            ByteCount = seb.GetBytes(s.ToCharArray(), 0, s.Length, SendBuffer, 0)
+            ByteCount = Encoding.ASCII.GetBytes(s.ToCharArray(), 0, s.Length, SendBuffer, 0)
 
             For port = 0 To PortsToSend.Length - 1
                 ' Each port has its own Try, so a bad or failing port is logged and the remaining

@@ -123,9 +123,9 @@ Public Class PortProcessor
 
     Private Sub SerialPort1_DataReceived(ByVal sender As Object, ByVal e As SerialDataReceivedEventArgs)
 
-        Dim bundleWaitHeader = New Byte() {&H0}
-        Dim bundleFooter = New Byte() {&H1}
-        Dim getWaitHeader = New Byte() {&H2}
+        Dim badChecksumMarker = New Byte() {&H0}
+        Dim ffMissingMarker = New Byte() {&H1}
+        Dim feMissingMarker = New Byte() {&H2}
 
         Dim CheckSum As Integer
         Dim ByteToAdd As Integer
@@ -194,14 +194,14 @@ Public Class PortProcessor
                         AddByteToSerialPacket(ByteToAdd)
                     ElseIf SerialByteCount = SerialEcmLength - 3 Then
                         ' A missing FF before the final FE ends the packet and queues marker 1
-                        ' (bundleFooter) with length 1. The byte is not re-examined as a header.
+                        ' (ffMissingMarker) with length 1. The byte is not re-examined as a header.
                         If ByteToAdd = &HFF Then
                             AddByteToSerialPacket(ByteToAdd)
                         Else
                             SearchingForSerialPacket = True
                             SerialHeaderCharFound = 0
                             SerialByteCount = 0
-                            Dim ed As EcmData = New EcmData(bundleFooter, 1, SerialEcmMode, PortNumber)
+                            Dim ed As EcmData = New EcmData(ffMissingMarker, 1, SerialEcmMode, PortNumber)
                             'Enqueue the Data
                             SyncLock (SyncPacketQ.SyncRoot)
                                 SyncPacketQ.Enqueue(ed)
@@ -211,10 +211,10 @@ Public Class PortProcessor
                         If ByteToAdd = &HFE Then
                             AddByteToSerialPacket(ByteToAdd)
                         Else
-                            ' A missing FE queues marker 2 (getWaitHeader). A checksum mismatch
-                            ' queues marker 0 (bundleWaitHeader). The mode recorded is the one
+                            ' A missing FE queues marker 2 (feMissingMarker). A checksum mismatch
+                            ' queues marker 0 (badChecksumMarker). The mode recorded is the one
                             ' from this packet's header.
-                            Dim ed As EcmData = New EcmData(getWaitHeader, 1, SerialEcmMode, PortNumber)
+                            Dim ed As EcmData = New EcmData(feMissingMarker, 1, SerialEcmMode, PortNumber)
                             'Enqueue the Data
                             SyncLock (SyncPacketQ.SyncRoot)
                                 SyncPacketQ.Enqueue(ed)
@@ -243,7 +243,7 @@ Public Class PortProcessor
                             SearchingForSerialPacket = True
                             SerialHeaderCharFound = 0
                             SerialByteCount = 0
-                            Dim ed As EcmData = New EcmData(bundleWaitHeader, 1, SerialEcmMode, PortNumber)
+                            Dim ed As EcmData = New EcmData(badChecksumMarker, 1, SerialEcmMode, PortNumber)
                             'Enqueue the Data
                             SyncLock (SyncPacketQ.SyncRoot)
                                 SyncPacketQ.Enqueue(ed)
@@ -340,13 +340,13 @@ Public Class PortProcessor
 #Region "Ethernet Process"
     Private Sub EthernetProcess()
 
-        Dim bundleWaitHeader = New Byte() {&H0}
-        Dim bundleFooter = New Byte() {&H1}
-        Dim getWaitHeader = New Byte() {&H2}
-        Dim portClosedHeader = New Byte() {&H3}
-        Dim socketClosedHeader = New Byte() {&H4}
-        Dim ethPortOpenHeader = New Byte() {&H5}
-        Dim ethPortClosedHeader = New Byte() {&H6}
+        Dim badChecksumMarker = New Byte() {&H0}
+        Dim ffMissingMarker = New Byte() {&H1}
+        Dim feMissingMarker = New Byte() {&H2}
+        Dim listeningMarker = New Byte() {&H3}
+        Dim connectedMarker = New Byte() {&H4}
+        Dim ethPortOpenMarker = New Byte() {&H5}
+        Dim ethPortClosedMarker = New Byte() {&H6}
         Dim EcmDataByte(0) As Byte
         Dim EthernetEcmLength As Integer = 0
         Dim EthernetEcmMode As Integer = 0
@@ -364,7 +364,7 @@ Public Class PortProcessor
                 ' Marker 3 is queued each time listening starts. Marker 4 is queued each time a
                 ' client is accepted. Both use the mode of the last packet seen, which is 0 before
                 ' any packet.
-                Dim ed1 = New EcmData(portClosedHeader, 1, EthernetEcmMode, PortNumber)
+                Dim ed1 = New EcmData(listeningMarker, 1, EthernetEcmMode, PortNumber)
                 'Enqueue the Data
                 SyncLock (SyncPacketQ.SyncRoot)
                     SyncPacketQ.Enqueue(ed1)
@@ -373,7 +373,7 @@ Public Class PortProcessor
                 tenDebug("EthernetProcess. Waiting for a Connection for Port " + (PortNumber + 1).ToString, LogSeverity.ControlComm)
                 aTcpClient = aTcpListener.AcceptTcpClient()
                 tenDebug("EthernetProcess.  Connection Accepted for Port " + (PortNumber + 1).ToString, LogSeverity.ControlComm)
-                Dim ed2 = New EcmData(socketClosedHeader, 1, EthernetEcmMode, PortNumber)
+                Dim ed2 = New EcmData(connectedMarker, 1, EthernetEcmMode, PortNumber)
                 'Enqueue the Data
                 SyncLock (SyncPacketQ.SyncRoot)
                     SyncPacketQ.Enqueue(ed2)
@@ -397,7 +397,7 @@ Public Class PortProcessor
                         bytesRead = aStream.Read(EcmDataByte, 0, 1)
                     Catch ex As Exception
                         'socket is broken, probably program is stopped or unplugged.
-                        Dim ed3 = New EcmData(ethPortClosedHeader, 1, EthernetEcmMode, PortNumber)
+                        Dim ed3 = New EcmData(ethPortClosedMarker, 1, EthernetEcmMode, PortNumber)
                         'Enqueue the Data
                         SyncLock (SyncPacketQ.SyncRoot)
                             SyncPacketQ.Enqueue(ed3)
@@ -408,7 +408,7 @@ Public Class PortProcessor
                     ' Read returning 0 means the remote side closed the stream.
                     If bytesRead = 0 Then
                         'remote side closed the connection
-                        Dim ed4 = New EcmData(ethPortClosedHeader, 1, EthernetEcmMode, PortNumber)
+                        Dim ed4 = New EcmData(ethPortClosedMarker, 1, EthernetEcmMode, PortNumber)
                         SyncLock (SyncPacketQ.SyncRoot)
                             SyncPacketQ.Enqueue(ed4)
                         End SyncLock
@@ -467,7 +467,7 @@ Public Class PortProcessor
                                 SearchingForEthernetPacket = True
                                 EthernetHeaderCharFound = 0
                                 EthernetByteCount = 0
-                                Dim ed As EcmData = New EcmData(bundleFooter, 1, EthernetEcmMode, PortNumber)
+                                Dim ed As EcmData = New EcmData(ffMissingMarker, 1, EthernetEcmMode, PortNumber)
                                 'Enqueue the Data
                                 SyncLock (SyncPacketQ.SyncRoot)
                                     SyncPacketQ.Enqueue(ed)
@@ -477,7 +477,7 @@ Public Class PortProcessor
                             If ByteToAdd = &HFE Then
                                 AddByteToEthernetPacket(ByteToAdd)
                             Else
-                                Dim ed As EcmData = New EcmData(getWaitHeader, 1, EthernetEcmMode, PortNumber)
+                                Dim ed As EcmData = New EcmData(feMissingMarker, 1, EthernetEcmMode, PortNumber)
                                 'Enqueue the Data
                                 SyncLock (SyncPacketQ.SyncRoot)
                                     SyncPacketQ.Enqueue(ed)
@@ -504,7 +504,7 @@ Public Class PortProcessor
                                 SearchingForEthernetPacket = True
                                 EthernetHeaderCharFound = 0
                                 EthernetByteCount = 0
-                                Dim ed As EcmData = New EcmData(bundleWaitHeader, 1, EthernetEcmMode, PortNumber)
+                                Dim ed As EcmData = New EcmData(badChecksumMarker, 1, EthernetEcmMode, PortNumber)
                                 'Enqueue the Data
                                 SyncLock (SyncPacketQ.SyncRoot)
                                     SyncPacketQ.Enqueue(ed)

@@ -1,9 +1,5 @@
 Imports System.Net.Sockets
-Imports System.Threading
 Imports system.string
-Imports system.Runtime.InteropServices
-Imports System.Runtime.CompilerServices
-Imports System.IO
 
 Public Class frmMain
     Private OptionsForm As frmOptions
@@ -103,11 +99,11 @@ Public Class frmMain
         End If
 
         Select Case My.Settings.DebugLevel
-            Case Is = 0
+            Case 0
                 OptionsForm.radFew.Checked = True
-            Case Is = 1
+            Case 1
                 OptionsForm.radMore.Checked = True
-            Case Is = 2
+            Case 2
                 OptionsForm.radAll.Checked = True
         End Select
 
@@ -207,7 +203,7 @@ Public Class frmMain
         OptionsForm.chkStartCsvFile.Checked = My.Settings.CsvOnStartup
         OptionsForm.chkStartMinimized.Checked = My.Settings.StartMinimized
         OptionsForm.chkEnableBroadcastsOnStartup.Checked = My.Settings.EnableOnStartup
-        OptionsForm.txtRemoteUdpPort.Text = My.Settings.RemoteUdpPort.ToString
+        OptionsForm.txtRemoteUdpPort.Text = My.Settings.RemoteUdpPort
 
         ' A path shorter than two characters falls back to the user's temp folder.
         If My.Settings.CsvPath.Length < 2 Then
@@ -533,14 +529,14 @@ Public Class frmMain
 
         ' Runs after UpdatePortsStatus, so it repaints all five rows white and then marks only the
         ' packet's source port yellow.
-        For ROWW As Integer = 0 To 4
-            For ColU As Integer = 0 To 4
-                M.grdPorts.Rows(ROWW).Cells(ColU).Style.BackColor = Color.White
+        For PortRow As Integer = 0 To 4
+            For ColIndex As Integer = 0 To 4
+                M.grdPorts.Rows(PortRow).Cells(ColIndex).Style.BackColor = Color.White
             Next
         Next
 
-        For ColU As Integer = 0 To 4
-            M.grdPorts.Rows(pPortNumber).Cells(ColU).Style.BackColor = Color.Yellow
+        For ColIndex As Integer = 0 To 4
+            M.grdPorts.Rows(pPortNumber).Cells(ColIndex).Style.BackColor = Color.Yellow
         Next
 
 

@@ -1,5 +1,4 @@
 Imports System.Net.Sockets
-Imports system.string
 
 Public Class frmMain
     Private OptionsForm As frmOptions

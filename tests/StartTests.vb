@@ -7,7 +7,7 @@ Public Class StartTests
         Assert.Equal(5, Read(Function() M.grdPorts.Rows.Count))
         Assert.Equal("TCP 8004", Read(Function() M.grdPorts.Rows(4).Cells(2).Value))
         Assert.Equal("05", Read(Function() M.grdPorts.Rows(4).Cells(0).Value))
-        Assert.Equal("01", Read(Function() M.grdEcmData.Rows(0).Cells(0).Value))
+        Assert.Equal("09", Read(Function() M.grdEcmData.Rows(8).Cells(0).Value))
         Assert.All(Ports, Sub(p) Assert.NotNull(p.Processor))
         Assert.All(Ecms, Sub(e) Assert.NotNull(e.Processor))
         Assert.True(Ports(4).Enabled)
